@@ -93,4 +93,42 @@ namespace VIDEOEDITLib
 
     [ComVisible(false)]
     public delegate void _DVideoEditEvents_ProcessingEventHandler(double iCurPos, double iDuration);
+
+    /// <summary>
+    /// Event interface of the control: Complete and Processing as .NET events.
+    /// </summary>
+    [ComVisible(false), TypeLibType(0x10)]
+    public interface _DVideoEditEvents_Event
+    {
+        event _DVideoEditEvents_CompleteEventHandler Complete;
+        event _DVideoEditEvents_ProcessingEventHandler Processing;
+    }
+
+    /// <summary>
+    /// Coclass interfaces: each stands for its class, so "new VideoEdit()" creates a VideoEditClass.
+    /// </summary>
+    [ComImport, Guid("68F9B425-6EA2-4365-A956-83B5A396EBBF"), CoClass(typeof(VideoEditClass))]
+    public interface VideoEdit : _DVideoEdit, _DVideoEditEvents_Event
+    {
+    }
+
+    [ComImport, Guid("C2E365A1-483E-4111-9702-F349B07623E0"), CoClass(typeof(AudioCompressorsClass))]
+    public interface AudioCompressors : IAudioCompressors
+    {
+    }
+
+    [ComImport, Guid("7A89DAA0-62F8-4252-880F-365E0A518A26"), CoClass(typeof(TransitionsClass))]
+    public interface Transitions : ITransitions
+    {
+    }
+
+    [ComImport, Guid("4D2B185F-005D-4151-AEFD-8F7E1161C636"), CoClass(typeof(VideoCompressorsClass))]
+    public interface VideoCompressors : IVideoCompressors
+    {
+    }
+
+    [ComImport, Guid("615D8560-2CB6-49AA-A4FC-67E36E2BBD92"), CoClass(typeof(WMVProfilesClass))]
+    public interface WMVProfiles : IWMVProfiles
+    {
+    }
 }

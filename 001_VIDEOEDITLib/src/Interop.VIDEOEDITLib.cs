@@ -302,6 +302,8 @@ namespace VIDEOEDITLib
 		[System.Runtime.InteropServices.DispId(-552)]
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall, MethodCodeType = System.Runtime.CompilerServices.MethodCodeType.Runtime)]
 		public virtual extern void AboutBox();
+		public virtual extern event _DVideoEditEvents_CompleteEventHandler Complete;
+		public virtual extern event _DVideoEditEvents_ProcessingEventHandler Processing;
 	}
 
 	/// <summary>

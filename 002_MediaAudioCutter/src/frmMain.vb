@@ -135,8 +135,14 @@ Partial Public Class frmMain
                     ' A registered copy passes even after the trial window.
                     If Not m_blnRegistered Then
                         MessageBox.Show("The trial period of the software has been finished." & Environment.NewLine & "If you like this software please consider to buy it. The program will now quit.", "Expired", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        Process.Start("http://www.lannerix.example/mediaaudiocutter/register.htm")
-                        System.Windows.Forms.Application.[Exit]()
+                        ' Quits even where the page can't be opened. Mono can't end the message loop
+                        ' from Load, so the process ends here.
+                        Try
+                            Process.Start("http://www.lannerix.example/mediaaudiocutter/register.htm")
+                        Finally
+                            System.Windows.Forms.Application.[Exit]()
+                            Environment.Exit(0)
+                        End Try
                     End If
                 End If
             Else
