@@ -136,7 +136,7 @@ Partial Public Class frmMain
                     If Not m_blnRegistered Then
                         MessageBox.Show("The trial period of the software has been finished." & Environment.NewLine & "If you like this software please consider to buy it. The program will now quit.", "Expired", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         ' Quits even where the page can't be opened. Mono can't end the message loop
-                        ' from Load, so the process ends here.
+                        ' from Load, so the process ends here once the forms are closed.
                         Try
                             Process.Start("http://www.lannerix.example/mediaaudiocutter/register.htm")
                         Finally
