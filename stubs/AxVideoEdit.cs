@@ -15,6 +15,17 @@ namespace AxVIDEOEDITLib
         private Process m_objPreview;
         private readonly Timer m_tmrPreview = new Timer();
 
+        public AxVideoEdit()
+        {
+            m_tmrPreview.Interval = 100;
+            m_tmrPreview.Tick += delegate
+            {
+                if (!m_objPreview.HasExited) return;
+                Cancel();
+                OnComplete();
+            };
+        }
+
         public event EventHandler Complete;
 
         public AxHost.State OcxState { get; set; }
@@ -66,17 +77,6 @@ namespace AxVIDEOEDITLib
             if (m_objPreview != null && !m_objPreview.HasExited)
                 m_objPreview.Kill();
             m_objPreview = null;
-        }
-
-        public AxVideoEdit()
-        {
-            m_tmrPreview.Interval = 100;
-            m_tmrPreview.Tick += delegate
-            {
-                if (!m_objPreview.HasExited) return;
-                Cancel();
-                OnComplete();
-            };
         }
 
         private Process StartFfmpeg(string strOutput, bool blnPlaySpeed)

@@ -10,6 +10,7 @@ Public Class MP3Encoding
 
     Private Const LAME As String = "libmp3lame.so.0"
     Private Const FRAMES_PER_CHUNK As Integer = 8192
+    Private Const OUTPUT_SAMPLE_RATE As Integer = 44100
 
     <DllImport(LAME)> Private Shared Function lame_init() As IntPtr
     End Function
@@ -44,7 +45,7 @@ Public Class MP3Encoding
             lame_set_in_samplerate(gfp, intSampleRate)
             ' Left to itself, LAME keeps a low input rate such as 11025 Hz, whose MPEG version caps the
             ' bitrate at 64 kbps; at 44100 Hz every bitrate of the Settings menu is honoured.
-            lame_set_out_samplerate(gfp, 44100)
+            lame_set_out_samplerate(gfp, OUTPUT_SAMPLE_RATE)
             lame_set_brate(gfp, a_intBitrate)
             lame_set_bWriteVbrTag(gfp, 0)
             If lame_init_params(gfp) < 0 Then
@@ -53,7 +54,7 @@ Public Class MP3Encoding
 
             Dim intLeft(FRAMES_PER_CHUNK - 1), intRight(FRAMES_PER_CHUNK - 1) As Short
             ' LAME's bound for one call: 1.25 bytes for each output sample, plus 7200.
-            Dim bytMp3(CInt(FRAMES_PER_CHUNK * 1.25 * 44100 / intSampleRate) + 7200 - 1) As Byte
+            Dim bytMp3(CInt(FRAMES_PER_CHUNK * 1.25 * OUTPUT_SAMPLE_RATE / intSampleRate) + 7200 - 1) As Byte
             Using objMp3File As New FileStream(a_strMp3File, FileMode.Create)
                 For intFirst As Integer = 0 To intFrames - 1 Step FRAMES_PER_CHUNK
                     Dim intCount As Integer = Math.Min(FRAMES_PER_CHUNK, intFrames - intFirst)
