@@ -345,7 +345,7 @@ Partial Public Class frmMain
             objMediaPlayer.Stop()
             CheckStartEndTime()
 
-            ' The player stays disabled until Complete or Stop Preview re-enables it.
+            ' The player stays disabled until Complete, Stop Preview or a failed start re-enables it.
             objMediaPlayer.Enabled = False
             objVideoEdit.Init()
             objVideoEdit.AddAudio(m_strMediaFileName, nupdStartTime.Value, nupdEndTime.Value)
@@ -353,6 +353,7 @@ Partial Public Class frmMain
             tbbStop.Enabled = True
         Catch ex As Exception
             HandleError(ex)
+            objMediaPlayer.Enabled = True
         Finally
             Me.Cursor = Cursors.Default
         End Try

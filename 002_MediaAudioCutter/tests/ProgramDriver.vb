@@ -81,11 +81,13 @@ Public Class ProgramDriver
         MainForm.Invoke(objAction)
     End Sub
 
-    ''' <summary>Waits for the message box with this caption, clicks a button, returns its text.</summary>
+    ''' <summary>Waits for the message box with this caption, clicks a button and waits for it to close, returns its text.</summary>
     Public Function Answer(ByVal strCaption As String, ByVal strButton As String) As String
         Dim objBox As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = strCaption AndAlso f.Visible AndAlso Not m_objOtherForms.Contains(f)))
         Dim objButton As Button = CType(MonoField(objBox, "buttons"), Button()).First(Function(b) b IsNot Nothing AndAlso b.Text = strButton)
         objBox.Invoke(New Action(AddressOf objButton.PerformClick))
+        ' Mono clears Modal once the box's message loop has ended, so the program has gone on.
+        WaitFor(Function() Not objBox.Modal)
         Return CStr(MonoField(objBox, "msgbox_text"))
     End Function
 
