@@ -99,7 +99,9 @@ Public Class ProgramDriver
     End Sub
 
     Public Sub ChooseFile(ByVal objDialog As FileDialog, ByVal strFileName As String)
-        Dim objForm As Form = WaitFor(Function() If(CType(MonoField(objDialog, "form"), Form).Visible, CType(MonoField(objDialog, "form"), Form), Nothing))
+        ' Mono makes the dialog's form once, in its constructor.
+        Dim objForm As Form = CType(MonoField(objDialog, "form"), Form)
+        WaitFor(Function() objForm.Visible)
         objForm.Invoke(New Action(Sub()
                                       CType(MonoField(objDialog, "fileNameComboBox"), ComboBox).Text = strFileName
                                       CType(MonoField(objDialog, "openSaveButton"), Button).PerformClick()
