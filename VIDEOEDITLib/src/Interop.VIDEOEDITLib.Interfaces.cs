@@ -8,7 +8,7 @@ namespace VIDEOEDITLib
     /// Dispatch-only interface: every call goes through IDispatch.Invoke by DispId, so the DispId
     /// values, not the member order, must match the component.
     /// </summary>
-    [ComImport, Guid("68F9B425-6EA2-4365-A956-83B5A396EBBF"), TypeLibType(0x1010), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    [ComImport, Guid("68F9B425-6EA2-4365-A956-83B5A396EBBF"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DVideoEdit
     {
         /// <summary>
@@ -17,43 +17,43 @@ namespace VIDEOEDITLib
         /// </summary>
         [DispId(15), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         bool Save([In, MarshalAs(UnmanagedType.BStr)] string strFileName);
-        [DispId(0x10), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(16), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void Cancel();
-        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x11)]
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(17)]
         void Init();
-        [DispId(0x12), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(18), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         double GetFileDuration([In, MarshalAs(UnmanagedType.BStr)] string strFileName);
-        [DispId(0x13), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(19), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         double GetTotalDuration();
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(20)]
         bool Preview();
         /// <summary>
         /// Start and stop are doubles in the same units as GetFileDuration.
         /// </summary>
-        [DispId(0x15), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(21), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         bool AddAudio([In, MarshalAs(UnmanagedType.BStr)] string strFile, double iAudioStart, double iAudioStop);
         /// <summary>
         /// iStretchMode is a 16-bit value passed straight through; valid codes are defined by the
         /// component, not here.
         /// </summary>
-        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x16)]
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(22)]
         bool AddVideo([In, MarshalAs(UnmanagedType.BStr)] string strFile, double iVideoStart, double iVideoStop, short iStretchMode);
-        [DispId(0x17), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(23), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         bool AddBgVideo([In, MarshalAs(UnmanagedType.BStr)] string strFile, double iVideoStart, double iVideoStop, short iStretchMode);
-        [DispId(0x18), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(24), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         bool AddTransition([In] short iTransitionID, [In] double iStart, [In] double iStop);
-        [DispId(0x19), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(25), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         bool GetFrame([In, MarshalAs(UnmanagedType.BStr)] string strInputFile, [In] double iSecond, [In, MarshalAs(UnmanagedType.BStr)] string strBitmapFile);
         /// <summary>
         /// Width and height are shorts, so sizes above 32767 cannot be requested.
         /// </summary>
-        [DispId(0x1a), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(26), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         bool GetFrameBySize([In, MarshalAs(UnmanagedType.BStr)] string strInputFile, [In] double iSecond, [In, MarshalAs(UnmanagedType.BStr)] string strBitmapFile, [In] short iWidth, [In] short iHeight);
-        [DispId(0x1b), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(27), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         short GetFileHeight([In, MarshalAs(UnmanagedType.BStr)] string strFileName);
-        [DispId(0x1c), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(28), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         short GetFileWidth([In, MarshalAs(UnmanagedType.BStr)] string strFileName);
-        [DispId(0x1d), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        [DispId(29), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         double GetFileFrameRate([In, MarshalAs(UnmanagedType.BStr)] string strFileName);
         /// <summary>
         /// iSamplesPerSec is a short, so rates above 32767 (for example 44100) do not fit in this
@@ -72,7 +72,7 @@ namespace VIDEOEDITLib
     /// Outgoing event interface; a sink implementing it receives Complete and Processing from the
     /// component.
     /// </summary>
-    [ComImport, Guid("E050DEB5-639A-4730-80BC-A25AE602259D"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(0x1000)]
+    [ComImport, Guid("E050DEB5-639A-4730-80BC-A25AE602259D"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface _DVideoEditEvents
     {
         [DispId(1), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
@@ -97,7 +97,7 @@ namespace VIDEOEDITLib
     /// <summary>
     /// Event interface of the control: Complete and Processing as .NET events.
     /// </summary>
-    [ComVisible(false), TypeLibType(0x10)]
+    [ComVisible(false), TypeLibType(TypeLibTypeFlags.FHidden)]
     public interface _DVideoEditEvents_Event
     {
         event _DVideoEditEvents_CompleteEventHandler Complete;

@@ -25,12 +25,12 @@ namespace VIDEOEDITLib
 		/// Called by the component with two progress values. The handler receives them in the same
 		/// order, without any conversion.
 		/// </summary>
-		public void Processing(double a, double b)
+		public void Processing(double iCurPos, double iDuration)
 		{
 			// The delegate is null until a handler is attached, so without this check a progress
 			// event with no subscriber would throw. Both values are passed on unchanged and in the
 			// same order the component sent them.
-			if (m_ProcessingDelegate != null) m_ProcessingDelegate(a, b);
+			if (m_ProcessingDelegate != null) m_ProcessingDelegate(iCurPos, iDuration);
 		}
 		/// <summary>
 		/// Called by the component when an operation finishes. It takes no arguments, so the
@@ -63,7 +63,7 @@ namespace VIDEOEDITLib
 	[System.Runtime.InteropServices.ComImport]
 	[System.Runtime.InteropServices.Guid("B7750E58-0847-4D7F-84B0-7C3FE8343533")]
 	[System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class AudioCompressorsClass : IAudioCompressors, AudioCompressors
 	{
 		/// <returns>Returns value of type System.Int16</returns>
@@ -78,15 +78,15 @@ namespace VIDEOEDITLib
 	}
 
 	/// <summary>
-	/// Interface type 2 is IDispatch-only, and type-lib flag 4096 marks it dispatchable. Calls are
+	/// InterfaceIsIDispatch makes it IDispatch-only, and FDispatchable marks it dispatchable. Calls are
 	/// therefore bound by DispId rather than by vtable slot. The DispIds here must match the
 	/// component's, or calls will reach the wrong member. Method order in this declaration does not
 	/// matter, but the ids do. The same rule applies to the matching members of
 	/// AudioCompressorsClass.
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)4096)]
-	[System.Runtime.InteropServices.InterfaceType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+	[System.Runtime.InteropServices.InterfaceType(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
 	[System.Runtime.InteropServices.Guid("C2E365A1-483E-4111-9702-F349B07623E0")]
 	public interface IAudioCompressors
 	{
@@ -108,8 +108,8 @@ namespace VIDEOEDITLib
 	/// returns.
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)4096)]
-	[System.Runtime.InteropServices.InterfaceType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+	[System.Runtime.InteropServices.InterfaceType(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
 	[System.Runtime.InteropServices.Guid("7A89DAA0-62F8-4252-880F-365E0A518A26")]
 	public interface ITransitions
 	{
@@ -130,8 +130,8 @@ namespace VIDEOEDITLib
 	/// keep the same three ids.
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)4096)]
-	[System.Runtime.InteropServices.InterfaceType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+	[System.Runtime.InteropServices.InterfaceType(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
 	[System.Runtime.InteropServices.Guid("4D2B185F-005D-4151-AEFD-8F7E1161C636")]
 	public interface IVideoCompressors
 	{
@@ -156,8 +156,8 @@ namespace VIDEOEDITLib
 	/// in step with this interface.
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)4096)]
-	[System.Runtime.InteropServices.InterfaceType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+	[System.Runtime.InteropServices.InterfaceType(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
 	[System.Runtime.InteropServices.Guid("615D8560-2CB6-49AA-A4FC-67E36E2BBD92")]
 	public interface IWMVProfiles
 	{
@@ -183,7 +183,7 @@ namespace VIDEOEDITLib
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
 	[System.Runtime.InteropServices.Guid("974295E2-B12E-4EBE-9003-DFCDEAA2B9C6")]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	[System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
 	public class TransitionsClass : ITransitions, Transitions
 	{
@@ -204,7 +204,7 @@ namespace VIDEOEDITLib
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
 	[System.Runtime.InteropServices.Guid("1D2B458E-8F0B-491B-83BA-80727867F9B1")]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	[System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
 	public class VideoCompressorsClass : IVideoCompressors, VideoCompressors
 	{
@@ -230,7 +230,7 @@ namespace VIDEOEDITLib
 	[System.Runtime.InteropServices.ComImport]
 	[System.Runtime.InteropServices.Guid("57D9AF4C-23BA-47EC-A40B-2DA79641B285")]
 	[System.Runtime.InteropServices.ComSourceInterfaces("VIDEOEDITLib._DVideoEditEvents\0\0")]
-	[System.Runtime.InteropServices.TypeLibType(38)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | System.Runtime.InteropServices.TypeLibTypeFlags.FLicensed | System.Runtime.InteropServices.TypeLibTypeFlags.FControl)]
 	[System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
 	public class VideoEditClass : _DVideoEdit, VideoEdit, _DVideoEditEvents_Event
 	{
@@ -312,7 +312,7 @@ namespace VIDEOEDITLib
 	/// </summary>
 	[System.Runtime.InteropServices.ComImport]
 	[System.Runtime.InteropServices.Guid("51F9D109-B50D-48B9-ACB3-C950CA24EBFA")]
-	[System.Runtime.InteropServices.TypeLibType((System.Int16)2)]
+	[System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	[System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
 	public class WMVProfilesClass : IWMVProfiles, WMVProfiles
 	{
