@@ -50,7 +50,7 @@ Partial Class frmMain
     Friend WithEvents lblStartAt As System.Windows.Forms.Label
     Friend WithEvents mnuMarkEnd As System.Windows.Forms.MenuItem
     Friend WithEvents mnuMarkStart As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSeperator3 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuHelp As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAbout As System.Windows.Forms.MenuItem
     Friend WithEvents mnuHelpTopics As System.Windows.Forms.MenuItem
@@ -99,7 +99,7 @@ Partial Class frmMain
         Me.mmnuMenu = New System.Windows.Forms.MainMenu
         Me.mnuFile = New System.Windows.Forms.MenuItem
         Me.mnuSeperator = New System.Windows.Forms.MenuItem
-        Me.MenuItem3 = New System.Windows.Forms.MenuItem
+        Me.mnuSeperator3 = New System.Windows.Forms.MenuItem
         Me.mnuSeperator2 = New System.Windows.Forms.MenuItem
         Me.mnuExit = New System.Windows.Forms.MenuItem
         Me.mnuSettings = New System.Windows.Forms.MenuItem
@@ -311,7 +311,7 @@ Partial Class frmMain
         'mnuFile
         '
         Me.mnuFile.Index = 0
-        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSaveFile, Me.mnuSeperator, Me.mnuMarkStart, Me.mnuMarkEnd, Me.MenuItem3, Me.mnuPreview, Me.mnuStop, Me.mnuSeperator2, Me.mnuExit})
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSaveFile, Me.mnuSeperator, Me.mnuMarkStart, Me.mnuMarkEnd, Me.mnuSeperator3, Me.mnuPreview, Me.mnuStop, Me.mnuSeperator2, Me.mnuExit})
         Me.mnuFile.Text = "&File"
         '
         'mnuSeperator
@@ -319,10 +319,10 @@ Partial Class frmMain
         Me.mnuSeperator.Index = 2
         Me.mnuSeperator.Text = "-"
         '
-        'MenuItem3
+        'mnuSeperator3
         '
-        Me.MenuItem3.Index = 5
-        Me.MenuItem3.Text = "-"
+        Me.mnuSeperator3.Index = 5
+        Me.mnuSeperator3.Text = "-"
         '
         'mnuSeperator2
         '
