@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Linq
 
 ''' <summary>
-''' The program's jobs, each tried from its start as a user does.
+''' The program's commands, each tried from its start as a user does.
 ''' </summary>
 Public Class FormTests
     Private Shared ReadOnly m_strTone40 As String = Media.Make("tone40.mp3", Media.Tone(40) & " -b:a 128k")
