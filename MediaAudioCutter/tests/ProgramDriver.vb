@@ -106,6 +106,8 @@ Public Class ProgramDriver
                                       CType(MonoField(objDialog, "fileNameComboBox"), ComboBox).Text = strFileName
                                       CType(MonoField(objDialog, "openSaveButton"), Button).PerformClick()
                                   End Sub))
+        ' Once the dialog's loop has ended, the program reads the chosen name before it takes another call.
+        WaitFor(Function() Not objForm.Modal)
     End Sub
 
     ''' <summary>Marks a selection by typing the times into Start at and End at.</summary>
@@ -154,6 +156,9 @@ Public Class ProgramDriver
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The form leaves its play-time timer to the end of the process, which would run its Elapsed
+        ' handler on the closed form while the tests go on.
+        If m_objMainForm IsNot Nothing Then m_objMainForm.tmrPlayTime.Dispose()
         ' Closes what this run left open, its dialogs first.
         If m_objThread IsNot Nothing AndAlso m_objThread.IsAlive Then
             For Each objForm As Form In Application.OpenForms.Cast(Of Form).Except(m_objOtherForms).Reverse().ToList()
